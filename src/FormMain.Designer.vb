@@ -543,13 +543,13 @@ Partial Class FormMain
         '
         Me.UseColumnsOrderToolStripMenuItem.Name = "UseColumnsOrderToolStripMenuItem"
         Me.UseColumnsOrderToolStripMenuItem.Size = New System.Drawing.Size(192, 22)
-        Me.UseColumnsOrderToolStripMenuItem.Text = "By Default Columns"
+        Me.UseColumnsOrderToolStripMenuItem.Text = "By Displayed Columns"
         '
         'IgnoreColumnsOrderToolStripMenuItem
         '
         Me.IgnoreColumnsOrderToolStripMenuItem.Name = "IgnoreColumnsOrderToolStripMenuItem"
         Me.IgnoreColumnsOrderToolStripMenuItem.Size = New System.Drawing.Size(192, 22)
-        Me.IgnoreColumnsOrderToolStripMenuItem.Text = "By Displayed Columns"
+        Me.IgnoreColumnsOrderToolStripMenuItem.Text = "By Default Columns"
         '
         'ViewChangelogToolStripMenuItem
         '

@@ -977,8 +977,8 @@ Public Class FormMain
 
         For i As Integer = 0 To ListViewUpdateList.SelectedItems.Count - 1
             For w As Integer = 0 To ListViewUpdateList.Columns.Count - 1
-                ' Output slot w takes the subitem whose index is the display position of column w.
-                theList.Append(ListViewUpdateList.SelectedItems(i).SubItems(Convert.ToInt32(arrOrder(w))).Text).AppendLine()
+                ' Output slot w takes the subitem of the column displayed at position w.
+                theList.Append(ListViewUpdateList.SelectedItems(i).SubItems(Array.IndexOf(arrOrder, w.ToString)).Text).AppendLine()
             Next
 
             Dim listOfChangelogsTW As New ArrayList
