@@ -369,6 +369,7 @@ Public Class FormMain
                     If Not lint(0).Contains("-") AndAlso Not lint(1).Contains("-") Then
                         x2 = Val(lint(0).Replace("X:", "").Replace("{", "").Replace("}", ""))
                         y2 = Val(lint(1).Replace("Y:", "").Replace("{", "").Replace("}", ""))
+                        Me.StartPosition = FormStartPosition.Manual
                         Me.Location = New Point(x2, y2)
                     End If
                 End If
