@@ -50,6 +50,11 @@ Public Class SfoTests
         form.ButtonOpenFile.PerformClick()
 
         Assert.Equal("PCSB00123", form.TextBoxTitleID.Text)
+
+        Dim other = TextFile(".sfo", "<paramsfo><param key=""APP_VER"">01.00</param></paramsfo>")
+        Answer("Open", Sub(dialog) ChooseFile(dialog, other))
+        form.ButtonOpenFile.PerformClick()
+        Assert.Equal("", form.TextBoxTitleID.Text)
         form.Close()
     End Sub
 

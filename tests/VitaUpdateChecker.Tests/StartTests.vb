@@ -37,8 +37,11 @@ Public Class StartTests
 
     <Fact>
     Public Sub MissingOrUnreadableSettingsTakeTheirDefaults()
+        Dim failed = False
+        Answer("Error!", Sub(box) failed = True)
         Dim form = OpenForm("EditUrl=yes" & vbCrLf & "ColumnsAutoResize=" & vbCrLf & "SimpleInterface=True" & vbCrLf)
 
+        Assert.False(failed)
         Assert.False(form.CheckBoxEdit.Checked)
         Assert.False(FormMain.Configurations.ColumnsAutoResize)
         Assert.Equal("https://gs-sec.ww.np.dl.playstation.net/pl/np/", FormMain.Configurations.EditUrlLink)
