@@ -972,8 +972,8 @@ Public Class FormMain
             End If
         Next
 
-        ' Every index gets a trailing pipe, leaving an empty last element after Split; only the
-        ' first Columns.Count entries are read.
+        ' Every index gets a trailing pipe, leaving an empty last element after Split, which
+        ' matches no display position.
         Dim arrOrder = orderBuilder.ToString.Split("|")
 
         For i As Integer = 0 To ListViewUpdateList.SelectedItems.Count - 1

@@ -38,9 +38,14 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub ClearEmptiesListAndBoxes()
-        Dim form = OpenForm()
+    Public Sub ClearAsksWhenConfiguredAndEmptiesListAndBoxes()
+        Dim form = OpenForm("DisplayConfirmation=True" & vbCrLf)
         CheckTitle(form, "PCSE00000")
+        Answer("Confirmation", Sub(box) box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "No").PerformClick())
+        form.ButtonClear.PerformClick()
+        Assert.Equal(3, form.ListViewUpdateList.Items.Count)
+
+        Answer("Confirmation", Sub(box) box.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick())
         form.ButtonClear.PerformClick()
 
         Assert.Equal(0, form.ListViewUpdateList.Items.Count)

@@ -37,6 +37,13 @@ Public Class UpdateTests
         Dim nl = Environment.NewLine
         Assert.Equal("PCSE00000:" & nl & vbCrLf & "v01.05" & vbCrLf & "Fixed a crash in chapter 3. Improved loading times . " & nl &
                      vbCrLf & "v01.01" & vbCrLf & "First update. " & nl, shown)
+
+        Dim expected = shown
+        shown = Nothing
+        form.ListViewUpdateList.Items(2).Selected = True
+        Answer("Changelog", Sub(dialog) shown = DirectCast(dialog, Changelog).TextBoxChangelog.Text)
+        form.ViewChangelogToolStripMenuItem.PerformClick()
+        Assert.Equal(expected, shown)
         form.Close()
     End Sub
 
