@@ -59,6 +59,11 @@ Public Module FormDriver
         DirectCast(controls.First(Function(c) c.Text = "Save" OrElse c.Text = "Open"), Button).PerformClick()
     End Sub
 
+    ''' <summary>Runs a non-public method, such as one of FormMain's event handlers, as its event would.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal ParamArray args() As Object)
+        target.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Sub
+
     Public Function CheckTitle(ByVal form As FormMain, ByVal titleId As String) As ListView.ListViewItemCollection
         form.TextBoxURLInput.Text = ServerBase()
         form.CheckBoxEdit.Checked = True

@@ -5,7 +5,7 @@ Public Class ListTests
     End Function
 
     Private Shared Sub ClickHeader(ByVal form As FormMain, ByVal index As Integer)
-        GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.ListViewUpdateList, {New ColumnClickEventArgs(index)})
+        Raise(form.ListViewUpdateList, "OnColumnClick", New ColumnClickEventArgs(index))
     End Sub
 
     <Fact>
@@ -13,7 +13,7 @@ Public Class ListTests
         Dim form = OpenForm()
         Dim rows = CheckTitle(form, "PCSE00000")
         Dim nl = Environment.NewLine
-        GetType(FormMain).GetMethod("ListViewUpdateList_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form.ListViewUpdateList, New KeyEventArgs(Keys.A Or Keys.Control)})
+        Raise(form, "ListViewUpdateList_KeyUp", form.ListViewUpdateList, New KeyEventArgs(Keys.A Or Keys.Control))
         Assert.Equal(3, form.ListViewUpdateList.SelectedItems.Count)
 
         form.CopySizeToolStripMenuItem.PerformClick()

@@ -22,9 +22,8 @@ Public Class SfoTests
     End Function
 
     Private Shared Sub Drop(ByVal form As FormMain, ByVal path As String)
-        Dim handler = GetType(FormMain).GetMethod("TextBoxTitleID_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim data As New DataObject(DataFormats.FileDrop, New String() {path})
-        handler.Invoke(form, {form.TextBoxTitleID, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+        Raise(form, "TextBoxTitleID_DragDrop", form.TextBoxTitleID, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
     <Fact>
