@@ -100,9 +100,9 @@ Public Class FormMain
 
     Private Sub BackgroundWorkerUpdateChecker_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorkerUpdateChecker.DoWork
 
-        ' DoWork fills the ListView, the changelog box and the export button from the worker
-        ' thread. This shared setting turns off the cross-thread check for every control in the
-        ' process, and nothing turns it back on.
+        ' DoWork changes the ListView, the changelog box and the export button through Invoke,
+        ' on the window's thread. This shared setting turns off the cross-thread check for every
+        ' control in the process, and nothing turns it back on.
         Control.CheckForIllegalCrossThreadCalls = False
 
         Dim indexSFX As Integer = 0
@@ -190,10 +190,10 @@ Public Class FormMain
                     item.SubItems.Add(urlUsed).Tag = urlUsed
                     item.Tag = Title 'tag we use for the changelog...
 
-                    ListViewUpdateList.Items.Add(item)
+                    Invoke(New MethodInvoker(Sub() ListViewUpdateList.Items.Add(item)))
 
                     If Configurations.ColumnsAutoResize Then _
-                        ListViewUpdateList.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
+                        Invoke(New MethodInvoker(Sub() ListViewUpdateList.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)))
 
                     reader.ReadToFollowing("package")
                 Loop
@@ -240,10 +240,10 @@ Public Class FormMain
                     item.SubItems.Add("hybrid").Tag = "hybrid"
                     item.SubItems.Add(urlUsed).Tag = urlUsed
                     item.Tag = Title
-                    ListViewUpdateList.Items.Add(item)
+                    Invoke(New MethodInvoker(Sub() ListViewUpdateList.Items.Add(item)))
 
                     If Configurations.ColumnsAutoResize Then _
-                        ListViewUpdateList.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
+                        Invoke(New MethodInvoker(Sub() ListViewUpdateList.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)))
 
                     reader.ReadToFollowing("hybrid_package")
                 Loop
@@ -274,7 +274,7 @@ Public Class FormMain
 
                         ' The box ends up holding the last non-empty changelog address in the
                         ' manifest.
-                        TextBoxChangelog.Text = If(Changelog <> "", Changelog, "No changelog available!")
+                        Invoke(New MethodInvoker(Sub() TextBoxChangelog.Text = If(Changelog <> "", Changelog, "No changelog available!")))
 
                     End If
                 Loop
@@ -302,7 +302,7 @@ Public Class FormMain
                 End Using
             Next
 
-            ButtonExport.Enabled = True
+            Invoke(New MethodInvoker(Sub() ButtonExport.Enabled = True))
 
         Catch ex As Exception
             ' Any failure, whether the download, a missing title or a short version text, shows
@@ -1254,7 +1254,8 @@ Public Class FormMain
     End Sub
 
     Private Sub TextBoxTitleID_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TextBoxTitleID.DragDrop
-        For Each strFileName As String In e.Data.GetData(DataFormats.FileDrop)
+        ' Dropped text carries no file list, so it gives an empty one and changes nothing.
+        For Each strFileName As String In If(e.Data.GetData(DataFormats.FileDrop), New String() {})
             If File.Exists(strFileName) Then
                 ' The first dropped file with an .sfo, .sfx or .xml extension that has a TITLE_ID
                 ' fills the box; later files are ignored.

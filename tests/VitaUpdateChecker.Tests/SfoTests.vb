@@ -37,6 +37,7 @@ Public Class SfoTests
 
         Drop(form, TextFile(".sfx", "<paramsfo><param key=""APP_VER"">01.00</param></paramsfo>"))
         Drop(form, TextFile(".sfo", "not a param file"))
+        Raise(form, "TextBoxTitleID_DragDrop", form.TextBoxTitleID, New DragEventArgs(New DataObject(DataFormats.StringFormat, "PCSE00000"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         Assert.Equal("PCSB00123", form.TextBoxTitleID.Text)
         form.Close()
     End Sub

@@ -3,8 +3,11 @@ Public Class UpdateTests
     <Fact>
     Public Sub CheckListsEveryPackageWithFormattedSizes()
         Dim form = OpenForm()
+        Dim changedOn = -1
+        AddHandler form.TextBoxChangelog.TextChanged, Sub() changedOn = Threading.Thread.CurrentThread.ManagedThreadId
         Dim rows = CheckTitle(form, "PCSE00000")
 
+        Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, changedOn)
         Assert.Equal(3, rows.Count)
         Assert.Equal({"Sample Game", "PCSE00000", "01.05", "v3.60", "251.00 MB"}, rows(1).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(5).Select(Function(s) s.Text).ToArray)
         Assert.Equal("v3.60 (!)", rows(2).SubItems(3).Text)
