@@ -22,7 +22,10 @@ Public Class SfoTests
     End Function
 
     Private Shared Sub Drop(ByVal form As FormMain, ByVal path As String)
-        Dim data As New DataObject(DataFormats.FileDrop, New String() {path})
+        Drop(form, New DataObject(DataFormats.FileDrop, New String() {path}))
+    End Sub
+
+    Private Shared Sub Drop(ByVal form As FormMain, ByVal data As DataObject)
         Raise(form, "TextBoxTitleID_DragDrop", form.TextBoxTitleID, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
@@ -37,7 +40,7 @@ Public Class SfoTests
 
         Drop(form, TextFile(".sfx", "<paramsfo><param key=""APP_VER"">01.00</param></paramsfo>"))
         Drop(form, TextFile(".sfo", "not a param file"))
-        Raise(form, "TextBoxTitleID_DragDrop", form.TextBoxTitleID, New DragEventArgs(New DataObject(DataFormats.StringFormat, "PCSE00000"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Drop(form, New DataObject(DataFormats.StringFormat, "PCSE00000"))
         Assert.Equal("PCSB00123", form.TextBoxTitleID.Text)
         form.Close()
     End Sub
