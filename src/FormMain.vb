@@ -493,7 +493,7 @@ Public Class FormMain
         'ListView Theme
         ListViewTheme.SetTheme(ListViewUpdateList)
         'TextBox Text
-        SetCueText.R(TextBoxTitleID, "Type Title ID or Drop PARAM.SFO here...")
+        SetCueText.SetCue(TextBoxTitleID, "Type Title ID or Drop PARAM.SFO here...")
 
         ' Moves the list up over the URL rows, from y 116 to 38, and adds the same 78 pixels to
         ' its height so the bottom edge stays put.

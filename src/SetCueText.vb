@@ -10,7 +10,7 @@ Public Class SetCueText
     Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As String) As IntPtr
     End Function
 
-    Public Shared Sub R(ByVal textBox As TextBox, ByVal text As String)
+    Public Shared Sub SetCue(ByVal textBox As TextBox, ByVal text As String)
         Try
             SendMessage(textBox.Handle, EM_SETCUEBANNER, IntPtr.Zero, text)
         Catch ex As TypeLoadException
