@@ -1136,11 +1136,11 @@ Public Class FormMain
             ' Matches "/np/" or "\np\" followed by nine letters, digits or hyphens; an address
             ' containing "/np/PCSE00000/" yields the header "PCSE00000:". Without a match no
             ' header line is written.
-            Dim reg As New System.Text.RegularExpressions.Regex("(?<tid>[/\\\\]np[/\\\\])(?<slash>[A-Z-0-9]{9})")
+            Dim reg As New System.Text.RegularExpressions.Regex("(?<np>[/\\\\]np[/\\\\])(?<tid>[A-Z-0-9]{9})")
             Dim regMatch = reg.Match(str)
 
             If regMatch.Success Then
-                sbuilder.Append(regMatch.Groups("slash").Value).Append(":").AppendLine()
+                sbuilder.Append(regMatch.Groups("tid").Value).Append(":").AppendLine()
             End If
 
             For Each kvp In dic_cl
