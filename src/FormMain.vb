@@ -498,7 +498,7 @@ Public Class FormMain
         ' Moves the list up over the URL rows, from y 116 to 38, and adds the same 78 pixels to
         ' its height so the bottom edge stays put.
         If Configurations.SimpleInterface Then
-            ListViewUpdateList.Location = New Size(12, 38)
+            ListViewUpdateList.Location = New Point(12, 38)
             ListViewUpdateList.Size = New Size(ListViewUpdateList.Width, ListViewUpdateList.Height + 78)
         End If
 
@@ -540,7 +540,7 @@ Public Class FormMain
         SaveCFG()
         If ListViewUpdateList.Items.Count > 0 Then
             If Configurations.DisplayConfirmation Then
-                Dim result As Object = MessageBox.Show("The Application will be Closed...\n\nDo you want to continue?".Replace("\n", vbCrLf), "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                Dim result As DialogResult = MessageBox.Show("The Application will be Closed...\n\nDo you want to continue?".Replace("\n", vbCrLf), "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If result = DialogResult.No Then
                     e.Cancel = True
                 End If
@@ -741,9 +741,8 @@ Public Class FormMain
         If url_manual Then
             TextBoxURLInput.BackColor = Color.White
         Else
-            ' The string arguments convert to 244 each, the same grey the designer gives the
-            ' read-only boxes.
-            TextBoxURLInput.BackColor = Color.FromArgb("244", "244", "244")
+            ' The same grey the designer gives the read-only boxes.
+            TextBoxURLInput.BackColor = Color.FromArgb(244, 244, 244)
         End If
         RefreshUrl()
     End Sub
@@ -802,7 +801,7 @@ Public Class FormMain
     Private Sub ButtonClear_Click(sender As Object, e As EventArgs) Handles ButtonClear.Click
         If ListViewUpdateList.Items.Count > 0 Then
             If Configurations.DisplayConfirmation Then
-                Dim result As Object = MessageBox.Show("The list will be Cleared...\n\nDo you want to continue?".Replace("\n", vbCrLf), "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                Dim result As DialogResult = MessageBox.Show("The list will be Cleared...\n\nDo you want to continue?".Replace("\n", vbCrLf), "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If result = DialogResult.No Then
                     Return
                 End If
