@@ -105,8 +105,6 @@ Public Class FormMain
         ' control in the process, and nothing turns it back on.
         Control.CheckForIllegalCrossThreadCalls = False
 
-        Dim indexSFX As Integer = 0
-
         Try
 
             Dim fcontent As String = ""
@@ -250,9 +248,6 @@ Public Class FormMain
 
             End Using
 
-            Dim changes1 As New StringBuilder
-            Dim changes1Indexless As String = ""
-
             Using reader = XmlReader.Create(New StringReader(fcontent))
                 reader.ReadToFollowing("changeinfo")
                 Do While reader.HasAttributes
@@ -263,14 +258,10 @@ Public Class FormMain
                     reader.ReadToFollowing("changeinfo")
 
                     If Changelog <> "" Then
-                        changes1.AppendLine(Changelog)
-
                         ' listOfChangelogs is not emptied at the start of a check, so entries from
                         ' earlier checks remain until Clear; lookups match entries to rows by
                         ' title ID text.
                         listOfChangelogs.Add(Changelog)
-
-                        changes1Indexless = Changelog
 
                         ' The box ends up holding the last non-empty changelog address in the
                         ' manifest.
@@ -294,8 +285,6 @@ Public Class FormMain
                         reader.ReadToFollowing("changeinfo_" & x.ToString("00"))
 
                         If changeX <> "" Then
-                            changes1.AppendLine(changeX)
-
                             listOfChangelogs.Add(changeX)
                         End If
                     Loop
@@ -443,8 +432,6 @@ Public Class FormMain
                 sb.Append(ListViewUpdateList.Columns.Item(i).DisplayIndex).Append("|")
             Next
             CFG.AddKey("ColumnsOrder", If(sb.ToString.Trim.Length > 0, sb.ToString.Substring(0, sb.ToString.Length - 1), ""))
-
-            sb.Clear()
 
             CFG.AddKey("ColumnsAutoResize", Configurations.ColumnsAutoResize)
             ' The link is saved from the text box whatever the checkbox state, so a base URL typed
@@ -1092,12 +1079,10 @@ Public Class FormMain
 
             Dim fcontent As String = ""
 
-            Dim urlUsed As String = str
-
             Dim read As WebClient = New WebClient()
             read.Encoding = Encoding.UTF8
 
-            fcontent = read.DownloadString(urlUsed)
+            fcontent = read.DownloadString(str)
 
             Dim xrSettings As New XmlReaderSettings
             ' Parse lets a changelog that carries a DOCTYPE load; with the resolver set to
