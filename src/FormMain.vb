@@ -42,12 +42,12 @@ Public Class FormMain
     ''' </summary>
     Private Function HMACHash256(ByVal tid As String)
 
-        Dim read = "np_" & tid
+        Dim message = "np_" & tid
         Dim strBuilder = New StringBuilder
         Dim encoder = New ASCIIEncoding
 
         Using hmac As New HMACSHA256(pkey)
-            Dim value() As Byte = encoder.GetBytes(read)
+            Dim value() As Byte = encoder.GetBytes(message)
             Dim digested() As Byte = hmac.ComputeHash(value)
             For offset As Integer = 0 To digested.Length - 1
                 strBuilder.Append(digested(offset).ToString("X2"))
@@ -113,13 +113,13 @@ Public Class FormMain
             ' the address downloaded nor the one stored in each row.
             Dim urlUsed As String = url_final
 
-            Dim read As WebClient = New WebClient()
-            read.Encoding = Encoding.UTF8
+            Dim client As WebClient = New WebClient()
+            client.Encoding = Encoding.UTF8
 
-            fcontent = read.DownloadString(urlUsed)
+            fcontent = client.DownloadString(urlUsed)
 
             Dim Title As String = ""
-            Dim Changelog As String = ""
+            Dim changelogUrl As String = ""
             Dim psHash As String = "N/A"
 
             ' Each section opens its own reader on the same text, so every search starts at the
@@ -254,18 +254,18 @@ Public Class FormMain
                     reader.MoveToFirstAttribute()
                     ' The first attribute of each changeinfo element is kept as the changelog
                     ' address; ReadChangelog later downloads it.
-                    Changelog = reader.Value
+                    changelogUrl = reader.Value
                     reader.ReadToFollowing("changeinfo")
 
-                    If Changelog <> "" Then
+                    If changelogUrl <> "" Then
                         ' listOfChangelogs is not emptied at the start of a check, so entries from
                         ' earlier checks remain until Clear; lookups match entries to rows by
                         ' title ID text.
-                        listOfChangelogs.Add(Changelog)
+                        listOfChangelogs.Add(changelogUrl)
 
                         ' The box ends up holding the last non-empty changelog address in the
                         ' manifest.
-                        Invoke(New MethodInvoker(Sub() TextBoxChangelog.Text = If(Changelog <> "", Changelog, "No changelog available!")))
+                        Invoke(New MethodInvoker(Sub() TextBoxChangelog.Text = If(changelogUrl <> "", changelogUrl, "No changelog available!")))
 
                     End If
                 Loop
@@ -336,16 +336,16 @@ Public Class FormMain
     ''' coordinates are not applied.
     ''' </summary>
     Private Sub SetMyAppSizeLocation(ByVal value As String, ByVal appWin As MyApp)
-        Dim sint(), lint() As String
+        Dim sizeParts(), locationParts() As String
         Dim x1, y1, x2, y2 As Integer
         Select Case appWin
             Case MyApp.Size
                 If value <> "Maximized" Then
-                    sint = value.Split(",")
-                    If sint.Length >= 2 Then
-                        If Not sint(0).Contains("-") AndAlso Not sint(1).Contains("-") Then
-                            x1 = Val(sint(0).Replace("Width:", "").Replace("{", "").Replace("}", ""))
-                            y1 = Val(sint(1).Replace("Height:", ""))
+                    sizeParts = value.Split(",")
+                    If sizeParts.Length >= 2 Then
+                        If Not sizeParts(0).Contains("-") AndAlso Not sizeParts(1).Contains("-") Then
+                            x1 = Val(sizeParts(0).Replace("Width:", "").Replace("{", "").Replace("}", ""))
+                            y1 = Val(sizeParts(1).Replace("Height:", ""))
                             Me.Size = New Size(x1, y1)
                         End If
                     End If
@@ -353,11 +353,11 @@ Public Class FormMain
                     Me.WindowState = FormWindowState.Maximized
                 End If
             Case MyApp.Location
-                lint = value.Split(",")
-                If lint.Length >= 2 Then
-                    If Not lint(0).Contains("-") AndAlso Not lint(1).Contains("-") Then
-                        x2 = Val(lint(0).Replace("X:", "").Replace("{", "").Replace("}", ""))
-                        y2 = Val(lint(1).Replace("Y:", "").Replace("{", "").Replace("}", ""))
+                locationParts = value.Split(",")
+                If locationParts.Length >= 2 Then
+                    If Not locationParts(0).Contains("-") AndAlso Not locationParts(1).Contains("-") Then
+                        x2 = Val(locationParts(0).Replace("X:", "").Replace("{", "").Replace("}", ""))
+                        y2 = Val(locationParts(1).Replace("Y:", "").Replace("{", "").Replace("}", ""))
                         Me.StartPosition = FormStartPosition.Manual
                         Me.Location = New Point(x2, y2)
                     End If
@@ -858,24 +858,24 @@ Public Class FormMain
     End Sub
 
     Private Sub CopyChangelogToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyChangelogToolStripMenuItem.Click
-        Dim listOfChangelogsTW As New ArrayList
+        Dim matchingChangelogs As New ArrayList
         For j As Integer = 0 To ListViewUpdateList.SelectedItems.Count - 1
             For k As Integer = 0 To listOfChangelogs.Count - 1
                 ' A changelog entry belongs to a row when its text contains the row's title ID
                 ' cell. Only the first new match per selected row is taken, and entries containing
                 ' "changeinfo_" are left out of the copy.
                 If listOfChangelogs.Item(k).ToString.Contains(ListViewUpdateList.SelectedItems(j).SubItems(1).Text) Then
-                    If Not listOfChangelogsTW.Contains(listOfChangelogs.Item(k).ToString) Then
-                        listOfChangelogsTW.Add(listOfChangelogs.Item(k).ToString)
+                    If Not matchingChangelogs.Contains(listOfChangelogs.Item(k).ToString) Then
+                        matchingChangelogs.Add(listOfChangelogs.Item(k).ToString)
                         Exit For
                     End If
                 End If
             Next
         Next
         Dim sbuilder = New StringBuilder
-        For i As Integer = 0 To listOfChangelogsTW.Count - 1
-            If Not listOfChangelogsTW(i).ToString.Contains("changeinfo_") Then
-                sbuilder.Append(listOfChangelogsTW(i).ToString).AppendLine()
+        For i As Integer = 0 To matchingChangelogs.Count - 1
+            If Not matchingChangelogs(i).ToString.Contains("changeinfo_") Then
+                sbuilder.Append(matchingChangelogs(i).ToString).AppendLine()
             End If
         Next
         My.Computer.Clipboard.SetText(sbuilder.ToString)
@@ -899,20 +899,20 @@ Public Class FormMain
                 theList.Append(ListViewUpdateList.SelectedItems(i).SubItems(w).Text).AppendLine()
             Next
 
-            Dim listOfChangelogsTW As New ArrayList
+            Dim matchingChangelogs As New ArrayList
             For j As Integer = 0 To ListViewUpdateList.SelectedItems.Count - 1
                 For k As Integer = 0 To listOfChangelogs.Count - 1
                     If listOfChangelogs.Item(k).ToString.Contains(ListViewUpdateList.SelectedItems(j).SubItems(1).Text) Then
-                        If Not listOfChangelogsTW.Contains(listOfChangelogs.Item(k).ToString) Then
-                            listOfChangelogsTW.Add(listOfChangelogs.Item(k).ToString)
+                        If Not matchingChangelogs.Contains(listOfChangelogs.Item(k).ToString) Then
+                            matchingChangelogs.Add(listOfChangelogs.Item(k).ToString)
                         End If
                     End If
                 Next
             Next
 
-            For l As Integer = 0 To listOfChangelogsTW.Count - 1
-                If listOfChangelogsTW(l).ToString.Contains(ListViewUpdateList.SelectedItems(i).SubItems(1).Text) Then
-                    theList.Append(listOfChangelogsTW(l).ToString).AppendLine()
+            For l As Integer = 0 To matchingChangelogs.Count - 1
+                If matchingChangelogs(l).ToString.Contains(ListViewUpdateList.SelectedItems(i).SubItems(1).Text) Then
+                    theList.Append(matchingChangelogs(l).ToString).AppendLine()
                 End If
             Next
 
@@ -968,20 +968,20 @@ Public Class FormMain
                 theList.Append(ListViewUpdateList.SelectedItems(i).SubItems(Array.IndexOf(arrOrder, w.ToString)).Text).AppendLine()
             Next
 
-            Dim listOfChangelogsTW As New ArrayList
+            Dim matchingChangelogs As New ArrayList
             For j As Integer = 0 To ListViewUpdateList.SelectedItems.Count - 1
                 For k As Integer = 0 To listOfChangelogs.Count - 1
                     If listOfChangelogs.Item(k).ToString.Contains(ListViewUpdateList.SelectedItems(j).SubItems(1).Text) Then
-                        If Not listOfChangelogsTW.Contains(listOfChangelogs.Item(k).ToString) Then
-                            listOfChangelogsTW.Add(listOfChangelogs.Item(k).ToString)
+                        If Not matchingChangelogs.Contains(listOfChangelogs.Item(k).ToString) Then
+                            matchingChangelogs.Add(listOfChangelogs.Item(k).ToString)
                         End If
                     End If
                 Next
             Next
 
-            For l As Integer = 0 To listOfChangelogsTW.Count - 1
-                If listOfChangelogsTW(l).ToString.Contains(ListViewUpdateList.SelectedItems(i).SubItems(1).Text) Then
-                    theList.Append(listOfChangelogsTW(l).ToString).AppendLine()
+            For l As Integer = 0 To matchingChangelogs.Count - 1
+                If matchingChangelogs(l).ToString.Contains(ListViewUpdateList.SelectedItems(i).SubItems(1).Text) Then
+                    theList.Append(matchingChangelogs(l).ToString).AppendLine()
                 End If
             Next
 
@@ -1055,34 +1055,34 @@ Public Class FormMain
     ''' DoEvents lets other handlers run meanwhile, which is why callers disable the list and the
     ''' changelog button first.
     ''' </summary>
-    Private Function ReadChangelog(ByVal str As String) As String
-        Dim temp1 As String = ""
-        Dim t1 = New Threading.Thread(Sub() temp1 = ReadChangelogThread(str))
-        t1.IsBackground = True
-        t1.Start()
+    Private Function ReadChangelog(ByVal changelogUrl As String) As String
+        Dim changelogText As String = ""
+        Dim readerThread = New Threading.Thread(Sub() changelogText = ReadChangelogThread(changelogUrl))
+        readerThread.IsBackground = True
+        readerThread.Start()
 
         Me.Focus()
 
-        Do Until t1.IsAlive = False
+        Do Until readerThread.IsAlive = False
             Threading.Thread.Sleep(1)
             Application.DoEvents()
         Loop
 
-        Return temp1
+        Return changelogText
     End Function
 
-    Private Function ReadChangelogThread(ByVal str As String)
+    Private Function ReadChangelogThread(ByVal changelogUrl As String)
         Try
 
             Dim sbuilder = New StringBuilder
-            Dim dic_cl = New Dictionary(Of String, String)
+            Dim changesByVersion = New Dictionary(Of String, String)
 
             Dim fcontent As String = ""
 
-            Dim read As WebClient = New WebClient()
-            read.Encoding = Encoding.UTF8
+            Dim client As WebClient = New WebClient()
+            client.Encoding = Encoding.UTF8
 
-            fcontent = read.DownloadString(str)
+            fcontent = client.DownloadString(changelogUrl)
 
             Dim xrSettings As New XmlReaderSettings
             ' Parse lets a changelog that carries a DOCTYPE load; with the resolver set to
@@ -1109,7 +1109,7 @@ Public Class FormMain
                     ' The key starts with a line break so each version begins on a new line in the
                     ' output. A repeated version makes Add throw, and the catch then returns the
                     ' exception message instead of the changelog.
-                    dic_cl.Add(vbCrLf & "v" & appVer, appChanges)
+                    changesByVersion.Add(vbCrLf & "v" & appVer, appChanges)
 
                     xr.ReadToFollowing("changes")
 
@@ -1121,13 +1121,13 @@ Public Class FormMain
             ' containing "/np/PCSE00000/" yields the header "PCSE00000:". Without a match no
             ' header line is written.
             Dim reg As New System.Text.RegularExpressions.Regex("(?<np>[/\\\\]np[/\\\\])(?<tid>[A-Z-0-9]{9})")
-            Dim regMatch = reg.Match(str)
+            Dim regMatch = reg.Match(changelogUrl)
 
             If regMatch.Success Then
                 sbuilder.Append(regMatch.Groups("tid").Value).Append(":").AppendLine()
             End If
 
-            For Each kvp In dic_cl
+            For Each kvp In changesByVersion
                 sbuilder.Append(kvp.Key & vbCrLf & kvp.Value).AppendLine()
             Next
 
@@ -1147,34 +1147,33 @@ Public Class FormMain
 
     Private Sub ButtonExport_Click(sender As Object, e As EventArgs) Handles ButtonExport.Click
         If ListViewUpdateList.Items.Count > 0 Then
-            Dim sbuild = New StringBuilder
-            Dim tempList = New StringBuilder
+            Dim exportText = New StringBuilder
             ' Writes the same per-row block as Copy All without column order, for every row: all
             ' column texts, then the changelog entries matching that row's title ID, then a blank
             ' line.
             For i As Integer = 0 To ListViewUpdateList.Items.Count - 1
                 For j As Integer = 0 To ListViewUpdateList.Columns.Count - 1
-                    tempList.Append(ListViewUpdateList.Items(i).SubItems(j).Text).AppendLine()
+                    exportText.Append(ListViewUpdateList.Items(i).SubItems(j).Text).AppendLine()
                 Next
 
-                Dim listOfChangelogsTW As New ArrayList
+                Dim matchingChangelogs As New ArrayList
                 For k As Integer = 0 To ListViewUpdateList.Items.Count - 1
                     For w As Integer = 0 To listOfChangelogs.Count - 1
                         If listOfChangelogs.Item(w).ToString.Contains(ListViewUpdateList.Items(k).SubItems(1).Text) Then
-                            If Not listOfChangelogsTW.Contains(listOfChangelogs.Item(w).ToString) Then
-                                listOfChangelogsTW.Add(listOfChangelogs.Item(w).ToString)
+                            If Not matchingChangelogs.Contains(listOfChangelogs.Item(w).ToString) Then
+                                matchingChangelogs.Add(listOfChangelogs.Item(w).ToString)
                             End If
                         End If
                     Next
                 Next
 
-                For z As Integer = 0 To listOfChangelogsTW.Count - 1
-                    If listOfChangelogsTW(z).ToString.Contains(ListViewUpdateList.Items(i).SubItems(1).Text) Then
-                        tempList.Append(listOfChangelogsTW(z).ToString).AppendLine()
+                For z As Integer = 0 To matchingChangelogs.Count - 1
+                    If matchingChangelogs(z).ToString.Contains(ListViewUpdateList.Items(i).SubItems(1).Text) Then
+                        exportText.Append(matchingChangelogs(z).ToString).AppendLine()
                     End If
                 Next
 
-                tempList.AppendLine()
+                exportText.AppendLine()
 
             Next
 
@@ -1188,7 +1187,7 @@ Public Class FormMain
                 .RestoreDirectory = True
                 .ShowHelp = False
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                    File.WriteAllText(.FileName, tempList.ToString, Encoding.UTF8)
+                    File.WriteAllText(.FileName, exportText.ToString, Encoding.UTF8)
                 End If
             End With
 
