@@ -40,7 +40,7 @@ Public Class FormMain
     ''' the 32-byte digest becomes 64 hex characters. ASCIIEncoding turns any non-ASCII character
     ''' into "?".
     ''' </summary>
-    Private Function HMACHash256(ByVal tid As String)
+    Private Function HMACHash256(ByVal tid As String) As String
 
         Dim message = "np_" & tid
         Dim strBuilder = New StringBuilder
@@ -221,7 +221,7 @@ Public Class FormMain
                     Dim verCid As String = "N/A"
                     ' Takes the four digits after "-A" in the content ID and puts a dot after the
                     ' second, so "-A0105" gives "01.05". Without a match the version stays N/A.
-                    Dim reg As New System.Text.RegularExpressions.Regex("(?<cid>-A)(?<ver>\d\d\d\d)")
+                    Dim reg As New Regex("(?<cid>-A)(?<ver>\d\d\d\d)")
                     Dim regMatch = reg.Match(id)
                     If regMatch.Success Then
                         verCid = regMatch.Groups("ver").Value.Insert(2, ".")
@@ -322,9 +322,7 @@ Public Class FormMain
 
                 Return pre
             Case MyApp.Location
-                Dim pre = Me.Location.ToString.Replace("=", ":")
-
-                Return pre
+                Return Me.Location.ToString.Replace("=", ":")
             Case Else
                 Return Nothing
         End Select
@@ -388,7 +386,7 @@ Public Class FormMain
 
     Public Sub LoadCFG()
         Try
-            Dim CFG As New CFGFile(CFGFilePath, System.Text.Encoding.UTF8)
+            Dim CFG As New CFGFile(CFGFilePath, Encoding.UTF8)
             CFG.Load()
 
             Configurations.WindowsSize = CFG.GetKeyValue("WindowsSize", "", Types.Strings)
@@ -412,7 +410,7 @@ Public Class FormMain
     Private Sub SaveCFG()
         Try
 
-            Dim CFG As New CFGFile(CFGFilePath, System.Text.Encoding.UTF8)
+            Dim CFG As New CFGFile(CFGFilePath, Encoding.UTF8)
             CFG.AddKey("WindowsSize", GetMyAppSizeLocation(MyApp.Size))
             CFG.AddKey("WindowsLocation", GetMyAppSizeLocation(MyApp.Location))
             Dim sb As New StringBuilder
@@ -452,7 +450,7 @@ Public Class FormMain
     ''' Re-enables the same controls ButtonCheck_Click disabled, whether the check succeeded or
     ''' failed.
     ''' </summary>
-    Private Sub BackgroundWorker_UpdateChecker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerUpdateChecker.RunWorkerCompleted
+    Private Sub BackgroundWorkerUpdateChecker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerUpdateChecker.RunWorkerCompleted
 
         ButtonOpenFile.Enabled = True
         ButtonUrlDefault.Enabled = True
@@ -749,7 +747,7 @@ Public Class FormMain
             ' Accepts four letters plus five digits, or five letters plus four digits, ignoring
             ' case; the text box already forces uppercase. The hash above is computed even for
             ' text that fails this test.
-            Dim reg1 As New System.Text.RegularExpressions.Regex("^[A-Z]{4}\d{5}$|^[A-Z]{4}[A-Z]\d{4}$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Dim reg1 As New Regex("^[A-Z]{4}\d{5}$|^[A-Z]{4}[A-Z]\d{4}$", RegexOptions.IgnoreCase)
             Dim regMatch = reg1.Match(tid)
 
             If Not regMatch.Success Then
@@ -1071,7 +1069,7 @@ Public Class FormMain
         Return changelogText
     End Function
 
-    Private Function ReadChangelogThread(ByVal changelogUrl As String)
+    Private Function ReadChangelogThread(ByVal changelogUrl As String) As String
         Try
 
             Dim sbuilder = New StringBuilder
@@ -1120,7 +1118,7 @@ Public Class FormMain
             ' Matches "/np/" or "\np\" followed by nine letters, digits or hyphens; an address
             ' containing "/np/PCSE00000/" yields the header "PCSE00000:". Without a match no
             ' header line is written.
-            Dim reg As New System.Text.RegularExpressions.Regex("(?<np>[/\\\\]np[/\\\\])(?<tid>[A-Z-0-9]{9})")
+            Dim reg As New Regex("(?<np>[/\\\\]np[/\\\\])(?<tid>[A-Z-0-9]{9})")
             Dim regMatch = reg.Match(changelogUrl)
 
             If regMatch.Success Then
